@@ -217,7 +217,7 @@ Public Class aitextrap_variables
                                     intCurrentCount = key
                                     objThisVarAssignment.VariableId = intCurrentCount
 
-                                    WriteLogDebug(2, "Variable ID: " & objThisVarAssignment.ValueObjectId)
+                                    WriteLogDebug(2, "Variable ID: " & objThisVarAssignment.VariableId)
                                     WriteLogDebug(2, "Object ID: " & objThisVarAssignment.ObjectId)
 
                                     ' Only assignments that exist are removed. A missing one is

@@ -1,0 +1,70 @@
+Imports System.IO
+Imports aitextraspi_variables
+Imports PluginSettings = aitextraspi_variables.My.MySettings
+
+Public Class DialogTests
+    Inherits LibraryTest
+
+    Sub New()
+        ProgressForm = New frmProgress
+    End Sub
+
+    <Fact>
+    Public Sub CsvDialogRestoresItsChoicesAndGoSavesThem()
+        With PluginSettings.Default
+            .DefVarCSVFileName = LibraryFile
+            .DefVarCSVCheckOnly = False
+            .DefAppendMultiSelectVars = True
+            Using dialog As New frmVariableUpdateViaCSV
+                dialog.Show()
+                Assert.Equal(LibraryFile, dialog.txtCSVFile.Text)
+                Assert.False(dialog.chkCheckOnly.Checked)
+                Assert.True(dialog.chkAppendMultiSelectVars.Checked)
+
+                dialog.chkCheckOnly.Checked = True
+                dialog.chkAppendMultiSelectVars.Checked = False
+                dialog.btnOK.PerformClick()
+                Assert.Equal(DialogResult.OK, dialog.DialogResult)
+            End Using
+            Assert.True(.DefVarCSVCheckOnly)
+            Assert.False(.DefAppendMultiSelectVars)
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub BulkDialogRestoresItsChoicesTogglesTheRemoveListAndGoSavesThem()
+        With PluginSettings.Default
+            .DefAction = "ADD"
+            .DefVariableToAssignIndex = 1
+            .DefVariableLOVToAssign = "Author,Reviewer"
+            .DefVariableValueTextToAssign = "text"
+            Using dialog As New frmVarBulkUpdate With {.LibraryVariables = LibraryVariables, .LibraryVariablesList = VariablesList,
+                    .LibraryVariablesListByName = VariablesByName, .LibraryVariablesExlFileObjectsList = VariablesExlFile, .ListOfValues = New List(Of String)}
+                dialog.Show()
+                Assert.True(dialog.rdoAddVars.Checked)
+                Assert.True(dialog.grpAddVars.Visible)
+                Assert.False(dialog.grpRemoveVars.Visible)
+                Assert.Equal("Audience", dialog.cmbVariableToAdd.Text)
+                Assert.Equal({"Admin", "Author", "Reviewer"}, dialog.chkListSelectToAdd.Items.Cast(Of String))
+                Assert.Equal({"Author", "Reviewer"}, dialog.chkListSelectToAdd.CheckedItems.Cast(Of String))
+                Assert.True(dialog.chkAppendMultiSelectVars.Visible)
+                Assert.Equal("text", dialog.txtVariableValueToAdd.Text)
+
+                dialog.rdoRemoveVars.Checked = True
+                Assert.True(dialog.grpRemoveVars.Visible)
+                dialog.btnSelectClearAll.PerformClick()
+                Assert.Equal(4, dialog.chkListRemoveVariables.CheckedItems.Count)
+                dialog.btnSelectClearAll.PerformClick()
+                Assert.Equal(0, dialog.chkListRemoveVariables.CheckedItems.Count)
+                dialog.rdoAddVars.Checked = True
+
+                dialog.chkListSelectToAdd.SetItemChecked(1, False)
+                dialog.btnOK.PerformClick()
+                Assert.Equal(DialogResult.OK, dialog.DialogResult)
+                Assert.Equal("Reviewer", dialog.SelectedLOVVariableVales)
+            End Using
+            Assert.Equal("ADD", .DefAction)
+            Assert.Equal("Reviewer", .DefVariableLOVToAssign)
+        End With
+    End Sub
+End Class
