@@ -508,7 +508,7 @@ Public Class aitextrap_variables
                                         ' Rows with fewer than three fields are skipped. Fields
                                         ' after the third are ignored.
                                         If currentCSVLine.Count < 3 Then
-                                            WriteLogDebug(1, "ERROR: Line is not in the required format: " & currentCSVLine.ToString)
+                                            WriteLogDebug(1, "ERROR: Line is not in the required format: " & String.Join(",", currentCSVLine))
                                         Else
                                             WriteLogDebug(2, "Object ID: " & currentCSVLine(0) & "; Variable Name: " & currentCSVLine(1) & "; Variable Value: " & currentCSVLine(2))
 
@@ -532,13 +532,13 @@ Public Class aitextrap_variables
 
                                                         If UpdateObjectVariable(objectService, variableService, intCount, bolDoUpdate, LibraryVariables, LibraryVariablesListByName, intObjectID, strVariableName, strVariableValue, bolAppendoVerMultiVars) Then
                                                             WriteLogDebug(1, "Variable Assigned: Object ID: " & currentCSVLine(0) & "; Variable Name: <" & currentCSVLine(1) & ">; Variable Value: '" & currentCSVLine(2) & "'")
-                                                        Else
-                                                            WriteLogDebug(1, "WARNING: Do not have permissions to update object: " & intObjectID)
                                                         End If
 
                                                         'increment the number of processed topics
                                                         intProcessedTopics += 1
 
+                                                    Else
+                                                        WriteLogDebug(1, "WARNING: Do not have permissions to update object: " & intObjectID)
                                                     End If
                                                 End If
 
@@ -573,6 +573,7 @@ Public Class aitextrap_variables
 
                 Dim libraryRefreshParams As New LibraryRefreshArgs
                 libraryRefreshParams.Type = LibraryRefreshType.RefreshAll
+                _proxy.RefreshLibrary(libraryRefreshParams)
 
                 ProgressForm.Refresh()
                 ProgressForm.btnClose.Enabled = True

@@ -20,7 +20,8 @@ Module sysvars
             .DefVarCSVCheckOnly = False
             .DefVarCSVFileName = ""
             .DefVariableToAssignIndex = 0
-            .DefVariableValueTextToAssign = 0
+            .DefVariableValueTextToAssign = ""
+            .DefVariableLOVToAssign = ""
             .DefVariableValueToAssignIndex = 0
             .DefAppendMultiSelectVars = False
             .Save()

@@ -77,6 +77,24 @@ Public Class PluginTests
     End Sub
 
     <Fact>
+    Public Sub ClearPluginSettingsLeavesNoRememberedChoice()
+        With PluginSettings.Default
+            .DefAction = "ADD"
+            .DefVarCSVCheckOnly = True
+            .DefVarCSVFileName = "a.csv"
+            .DefVariableToAssignIndex = 2
+            .DefVariableValueTextToAssign = "text"
+            .DefVariableLOVToAssign = "Admin"
+            .DefVariableValueToAssignIndex = 1
+            .DefAppendMultiSelectVars = True
+            ClearPluginSettingsThisPlugin()
+            Assert.Equal({"", "", "", ""}, {.DefAction, .DefVarCSVFileName, .DefVariableValueTextToAssign, .DefVariableLOVToAssign})
+            Assert.Equal({0, 0}, {.DefVariableToAssignIndex, .DefVariableValueToAssignIndex})
+            Assert.False(.DefVarCSVCheckOnly Or .DefAppendMultiSelectVars)
+        End With
+    End Sub
+
+    <Fact>
     Public Sub LogWritesOnlyLinesUpToTheDebugLevelToTheFileAndTheProgressWindow()
         Dim e As New AuthoritEventArgs With {.LocalFolder = Path.GetTempPath()}
         Assert.True(SetLogFile("aitextrapi_variables.tests.log", e))
