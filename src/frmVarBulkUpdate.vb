@@ -120,8 +120,11 @@ Public Class frmVarBulkUpdate
             rdoRemoveVars.Checked = True
         End If
         ' Setting the index raises SelectedIndexChanged, which fills the value list and re-applies
-        ' the saved checked values. It must run after the DataSource is bound.
-        cmbVariableToAdd.SelectedIndex = My.Settings.DefVariableToAssignIndex
+        ' the saved checked values. It must run after the DataSource is bound. An index saved with
+        ' a longer variable list, such as another library's, is left unset.
+        If My.Settings.DefVariableToAssignIndex < cmbVariableToAdd.Items.Count Then
+            cmbVariableToAdd.SelectedIndex = My.Settings.DefVariableToAssignIndex
+        End If
         txtVariableValueToAdd.Text = My.Settings.DefVariableValueTextToAssign
         chkAppendMultiSelectVars.Checked = My.Settings.DefAppendMultiSelectVars
     End Sub

@@ -65,6 +65,15 @@ Public Class DialogTests
             End Using
             Assert.Equal("ADD", .DefAction)
             Assert.Equal("Reviewer", .DefVariableLOVToAssign)
+
+            ' An index saved in a library with more variables than this one.
+            .DefVariableToAssignIndex = VariablesExlFile.Count
+            Using dialog As New frmVarBulkUpdate With {.LibraryVariables = LibraryVariables, .LibraryVariablesList = VariablesList,
+                    .LibraryVariablesListByName = VariablesByName, .LibraryVariablesExlFileObjectsList = VariablesExlFile, .ListOfValues = New List(Of String)}
+                dialog.Show()
+                Assert.True(dialog.grpAddVars.Visible)
+                Assert.Equal("text", dialog.txtVariableValueToAdd.Text)
+            End Using
         End With
     End Sub
 End Class
