@@ -474,89 +474,90 @@ Public Class aitextrap_variables
                             ' TextFieldParser treats quoted fields as one field by default, so a
                             ' quoted "a, b" in the value column stays whole and can carry several
                             ' LOV values.
-                            Dim strCSVFileReader = New TextFieldParser(strCSVFilePath)
+                            Using strCSVFileReader As New TextFieldParser(strCSVFilePath)
 
-                            strCSVFileReader.TextFieldType = FieldType.Delimited
+                                strCSVFileReader.TextFieldType = FieldType.Delimited
 
-                            strCSVFileReader.Delimiters = New String() {","}
+                                strCSVFileReader.Delimiters = New String() {","}
 
-                            Dim currentCSVLine As String()
+                                Dim currentCSVLine As String()
 
-                            ' Counts records read, starting at 1. It is used as the line number in
-                            ' logs, and record 1 is treated as the header.
-                            Dim intCount As Integer = 1
+                                ' Counts records read, starting at 1. It is used as the line number in
+                                ' logs, and record 1 is treated as the header.
+                                Dim intCount As Integer = 1
 
-                            While Not strCSVFileReader.EndOfData
-                                Try
-                                    'If we are trial version, then check the number of topics that have been processed
-                                    If (intProcessedTopics >= TRIAL_LIMIT And ApplicationLicence.IsTrial) Then
-                                        WriteLogDebug(1, "ERROR: Trial Limit of " & TRIAL_LIMIT & " topics exceeded. Finishing.")
-                                        Exit While
-                                    End If
+                                While Not strCSVFileReader.EndOfData
+                                    Try
+                                        'If we are trial version, then check the number of topics that have been processed
+                                        If (intProcessedTopics >= TRIAL_LIMIT And ApplicationLicence.IsTrial) Then
+                                            WriteLogDebug(1, "ERROR: Trial Limit of " & TRIAL_LIMIT & " topics exceeded. Finishing.")
+                                            Exit While
+                                        End If
 
-                                    ' A MalformedLineException from here is logged below, and
-                                    ' intCount still advances so later line numbers stay in step.
-                                    currentCSVLine = strCSVFileReader.ReadFields()
+                                        ' A MalformedLineException from here is logged below, and
+                                        ' intCount still advances so later line numbers stay in step.
+                                        currentCSVLine = strCSVFileReader.ReadFields()
 
-                                    'Do not try to update the first line
-                                    If intCount > 1 Then
+                                        'Do not try to update the first line
+                                        If intCount > 1 Then
 
-                                        Dim intObjectID As Integer
-                                        Dim strVariableName As String
-                                        Dim strVariableValue As String
+                                            Dim intObjectID As Integer
+                                            Dim strVariableName As String
+                                            Dim strVariableValue As String
 
-                                        ' Rows with fewer than three fields are skipped. Fields
-                                        ' after the third are ignored.
-                                        If currentCSVLine.Count < 3 Then
-                                            WriteLogDebug(1, "ERROR: Line is not in the required format: " & String.Join(",", currentCSVLine))
-                                        Else
-                                            WriteLogDebug(2, "Object ID: " & currentCSVLine(0) & "; Variable Name: " & currentCSVLine(1) & "; Variable Value: " & currentCSVLine(2))
-
-                                            ' A non-numeric object id is logged with its line
-                                            ' number, and the row is skipped.
-                                            If Integer.TryParse(currentCSVLine(0), intObjectID) Then
-
-                                                If Not objectService.CheckExists(intObjectID) Then
-                                                    WriteLogDebug(1, "WARNING: Line " & intCount & ": Object does not exist in the library: " & intObjectID)
-                                                Else
-                                                    ' Lower-cased for the lookup. The log below shows
-                                                    ' the name as written in the file.
-                                                    strVariableName = currentCSVLine(1).ToLower
-                                                    strVariableValue = currentCSVLine(2)
-
-                                                    WriteLogDebug(2, "Updating the variables...")
-
-                                                    'If this object has a valid id in the library then check
-                                                    'for permission to updated it
-                                                    If securityService.CheckPermissionsForObject(intObjectID, Permission.CheckOutCheckIn) Then
-
-                                                        If UpdateObjectVariable(objectService, variableService, intCount, bolDoUpdate, LibraryVariables, LibraryVariablesListByName, intObjectID, strVariableName, strVariableValue, bolAppendoVerMultiVars) Then
-                                                            WriteLogDebug(1, "Variable Assigned: Object ID: " & currentCSVLine(0) & "; Variable Name: <" & currentCSVLine(1) & ">; Variable Value: '" & currentCSVLine(2) & "'")
-                                                        End If
-
-                                                        'increment the number of processed topics
-                                                        intProcessedTopics += 1
-
-                                                    Else
-                                                        WriteLogDebug(1, "WARNING: Do not have permissions to update object: " & intObjectID)
-                                                    End If
-                                                End If
-
+                                            ' Rows with fewer than three fields are skipped. Fields
+                                            ' after the third are ignored.
+                                            If currentCSVLine.Count < 3 Then
+                                                WriteLogDebug(1, "ERROR: Line is not in the required format: " & String.Join(",", currentCSVLine))
                                             Else
-                                                WriteLogDebug(1, "WARNING: Line " & intCount & ": Object ID is not a number: " & currentCSVLine(0))
+                                                WriteLogDebug(2, "Object ID: " & currentCSVLine(0) & "; Variable Name: " & currentCSVLine(1) & "; Variable Value: " & currentCSVLine(2))
+
+                                                ' A non-numeric object id is logged with its line
+                                                ' number, and the row is skipped.
+                                                If Integer.TryParse(currentCSVLine(0), intObjectID) Then
+
+                                                    If Not objectService.CheckExists(intObjectID) Then
+                                                        WriteLogDebug(1, "WARNING: Line " & intCount & ": Object does not exist in the library: " & intObjectID)
+                                                    Else
+                                                        ' Lower-cased for the lookup. The log below shows
+                                                        ' the name as written in the file.
+                                                        strVariableName = currentCSVLine(1).ToLower
+                                                        strVariableValue = currentCSVLine(2)
+
+                                                        WriteLogDebug(2, "Updating the variables...")
+
+                                                        'If this object has a valid id in the library then check
+                                                        'for permission to updated it
+                                                        If securityService.CheckPermissionsForObject(intObjectID, Permission.CheckOutCheckIn) Then
+
+                                                            If UpdateObjectVariable(objectService, variableService, intCount, bolDoUpdate, LibraryVariables, LibraryVariablesListByName, intObjectID, strVariableName, strVariableValue, bolAppendoVerMultiVars) Then
+                                                                WriteLogDebug(1, "Variable Assigned: Object ID: " & currentCSVLine(0) & "; Variable Name: <" & currentCSVLine(1) & ">; Variable Value: '" & currentCSVLine(2) & "'")
+                                                            End If
+
+                                                            'increment the number of processed topics
+                                                            intProcessedTopics += 1
+
+                                                        Else
+                                                            WriteLogDebug(1, "WARNING: Do not have permissions to update object: " & intObjectID)
+                                                        End If
+                                                    End If
+
+                                                Else
+                                                    WriteLogDebug(1, "WARNING: Line " & intCount & ": Object ID is not a number: " & currentCSVLine(0))
+                                                End If
                                             End If
                                         End If
-                                    End If
-                                Catch ex As MalformedLineException
+                                    Catch ex As MalformedLineException
 
-                                    WriteLogDebug(1, "ERROR: Line " & intCount & ": Unexpected error when reading from file: " & strCSVFilePath & vbCrLf & ex.Message)
-                                End Try
+                                        WriteLogDebug(1, "ERROR: Line " & intCount & ": Unexpected error when reading from file: " & strCSVFilePath & vbCrLf & ex.Message)
+                                    End Try
 
-                                intCount += 1
-                                'reauth if necessary
-                                AuthenticationToken.ReAuthenitcateIfNessary(_GLOBAL_AutenticationService)
+                                    intCount += 1
+                                    'reauth if necessary
+                                    AuthenticationToken.ReAuthenitcateIfNessary(_GLOBAL_AutenticationService)
 
-                            End While
+                                End While
+                            End Using
 
                             WriteLogDebug(1, intProcessedTopics & " variables assigned.")
                         Catch ex As Exception
