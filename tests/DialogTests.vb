@@ -9,6 +9,14 @@ Public Class DialogTests
         ProgressForm = New frmProgress
     End Sub
 
+    ''' <summary>
+    ''' The bulk dialog given the sample library's variables, as the context-menu click hands them on.
+    ''' </summary>
+    Private Function NewBulkDialog() As frmVarBulkUpdate
+        Return New frmVarBulkUpdate With {.LibraryVariables = LibraryVariables, .LibraryVariablesList = VariablesList,
+            .LibraryVariablesListByName = VariablesByName, .LibraryVariablesExlFileObjectsList = VariablesExlFile, .ListOfValues = New List(Of String)}
+    End Function
+
     <Fact>
     Public Sub CsvDialogRestoresItsChoicesAndGoSavesThem()
         With PluginSettings.Default
@@ -38,8 +46,7 @@ Public Class DialogTests
             .DefVariableToAssignIndex = 1
             .DefVariableLOVToAssign = "Author,Reviewer"
             .DefVariableValueTextToAssign = "text"
-            Using dialog As New frmVarBulkUpdate With {.LibraryVariables = LibraryVariables, .LibraryVariablesList = VariablesList,
-                    .LibraryVariablesListByName = VariablesByName, .LibraryVariablesExlFileObjectsList = VariablesExlFile, .ListOfValues = New List(Of String)}
+            Using dialog = NewBulkDialog()
                 dialog.Show()
                 Assert.True(dialog.rdoAddVars.Checked)
                 Assert.True(dialog.grpAddVars.Visible)
@@ -68,8 +75,7 @@ Public Class DialogTests
 
             ' An index saved in a library with more variables than this one.
             .DefVariableToAssignIndex = VariablesExlFile.Count
-            Using dialog As New frmVarBulkUpdate With {.LibraryVariables = LibraryVariables, .LibraryVariablesList = VariablesList,
-                    .LibraryVariablesListByName = VariablesByName, .LibraryVariablesExlFileObjectsList = VariablesExlFile, .ListOfValues = New List(Of String)}
+            Using dialog = NewBulkDialog()
                 dialog.Show()
                 Assert.True(dialog.grpAddVars.Visible)
                 Assert.Equal("text", dialog.txtVariableValueToAdd.Text)
