@@ -162,7 +162,7 @@ Public Class aitextrap_variables
 
                 GetLibraryVariables(variableService, LibraryVariables, LibraryVariablesList, LibraryVariablesListByName, LibraryVariablesExlFileObjectsList)
 
-                Dim adoLibraryObjects As IList(Of ObjectBrief) = objectService.GetObjectBriefs(e.SelectedObjectIDs)
+                Dim lisSelectedObjects As IList(Of ObjectBrief) = objectService.GetObjectBriefs(e.SelectedObjectIDs)
 
                 frmMain.LibraryVariables = LibraryVariables
                 frmMain.LibraryVariablesList = LibraryVariablesList
@@ -171,7 +171,7 @@ Public Class aitextrap_variables
                 frmMain.ListOfValues = (New List(Of String))
 
                 ' Maps each variable id chosen for removal to its name.
-                Dim objBriefgettingVal As New Dictionary(Of Integer, String)
+                Dim objVariablesToRemove As New Dictionary(Of Integer, String)
 
                 'How many topics have been processed - this is expensive on the API
                 Dim intProcessedTopics As Integer = 0
@@ -186,7 +186,7 @@ Public Class aitextrap_variables
                         For n As Integer = 0 To frmMain.chkListRemoveVariables.CheckedItems.Count - 1
                             ' Keyed by variable id. The same id checked twice would make Add
                             ' throw.
-                            objBriefgettingVal.Add(frmMain.chkListRemoveVariables.CheckedItems(n).key, frmMain.chkListRemoveVariables.CheckedItems(n).value)
+                            objVariablesToRemove.Add(frmMain.chkListRemoveVariables.CheckedItems(n).key, frmMain.chkListRemoveVariables.CheckedItems(n).value)
 
                             WriteLogDebug(1, "    <" & frmMain.chkListRemoveVariables.CheckedItems(n).value & "> (" & frmMain.chkListRemoveVariables.CheckedItems(n).key & ")")
                         Next
@@ -198,7 +198,7 @@ Public Class aitextrap_variables
                         ' CheckAssignmentExists.
                         Dim objThisVarAssignment As New VariableAssignment
 
-                        For Each objBrief As AuthorIT.API.Dto.ObjectBrief In adoLibraryObjects
+                        For Each objBrief As AuthorIT.API.Dto.ObjectBrief In lisSelectedObjects
                             'If we are trial version, then check the number of topics that have been processed
                             If intProcessedTopics >= TRIAL_LIMIT And ApplicationLicence.IsTrial Then
                                 WriteLogDebug(1, "ERROR: Trial Limit of " & TRIAL_LIMIT & " topics exceeded. Finishing.")
@@ -213,7 +213,7 @@ Public Class aitextrap_variables
 
                                 objThisVarAssignment.ObjectId = objBrief.ObjectId
 
-                                For Each key As Integer In objBriefgettingVal.Keys
+                                For Each key As Integer In objVariablesToRemove.Keys
                                     intCurrentCount = key
                                     objThisVarAssignment.VariableId = intCurrentCount
 
@@ -279,23 +279,23 @@ Public Class aitextrap_variables
                             strVarToAddValue = frmMain.txtVariableValueToAdd.Text
                         End If
 
-                        Dim bolAppendoVerMultiVars As Boolean
+                        Dim bolAppendMultiSelectVars As Boolean
                         If frmMain.chkAppendMultiSelectVars.Checked Then
-                            bolAppendoVerMultiVars = True
+                            bolAppendMultiSelectVars = True
                         Else
-                            bolAppendoVerMultiVars = False
+                            bolAppendMultiSelectVars = False
                         End If
 
                         WriteLogDebug(1, "Adding variable: <" & strVarToAddName & "> (" & intVarToAddID & ")")
                         WriteLogDebug(1, "Adding value: " & strVarToAddValue)
-                        bolAppendoVerMultiVars = frmMain.chkAppendMultiSelectVars.Checked
-                        WriteLogDebug(1, "Appending LOV Values: " & bolAppendoVerMultiVars)
+                        bolAppendMultiSelectVars = frmMain.chkAppendMultiSelectVars.Checked
+                        WriteLogDebug(1, "Appending LOV Values: " & bolAppendMultiSelectVars)
 
                         Dim objThisVarAssignment As New VariableAssignment()
 
                         WriteLogDebug(1, "Assigning to object:")
 
-                        For Each objBrief As AuthorIT.API.Dto.ObjectBrief In adoLibraryObjects
+                        For Each objBrief As AuthorIT.API.Dto.ObjectBrief In lisSelectedObjects
                             'If we are trial version, then check the number of topics that have been processed
                             If intProcessedTopics >= TRIAL_LIMIT And ApplicationLicence.IsTrial Then
                                 WriteLogDebug(1, "ERROR: Trial Limit of " & TRIAL_LIMIT & " topics exceeded. Finishing.")
@@ -309,7 +309,7 @@ Public Class aitextrap_variables
                                 ' RowCount is 0 because there is no file line, and DoUpdate is
                                 ' always True here. The variable is looked up again by its combo
                                 ' text, case-insensitively.
-                                If UpdateObjectVariable(objectService, variableService, 0, True, LibraryVariables, LibraryVariablesListByName, objBrief.ObjectId, strVarToAddName, strVarToAddValue, bolAppendoVerMultiVars) Then
+                                If UpdateObjectVariable(objectService, variableService, 0, True, LibraryVariables, LibraryVariablesListByName, objBrief.ObjectId, strVarToAddName, strVarToAddValue, bolAppendMultiSelectVars) Then
                                     'Log the object start
                                     WriteLogDebug(1, "Variable Assigned: Object ID: " & objBrief.ObjectId & "; Variable Name: <" & strVarToAddName & ">; Variable Value: '" & strVarToAddValue & "'")
                                 End If
@@ -440,7 +440,7 @@ Public Class aitextrap_variables
                 GetLibraryVariables(variableService, LibraryVariables, LibraryVariablesList, LibraryVariablesListByName, LibraryVariablesExlFileObjectsList)
 
                 Dim bolDoUpdate As Boolean
-                Dim bolAppendoVerMultiVars As Boolean
+                Dim bolAppendMultiSelectVars As Boolean
 
                 'How many topics have been processed - this is expensive on the API
                 Dim intProcessedTopics As Integer = 0
@@ -458,13 +458,13 @@ Public Class aitextrap_variables
                     End If
 
                     If frmMain.chkAppendMultiSelectVars.Checked Then
-                        bolAppendoVerMultiVars = True
+                        bolAppendMultiSelectVars = True
                     Else
-                        bolAppendoVerMultiVars = False
+                        bolAppendMultiSelectVars = False
                     End If
 
                     WriteLogDebug(1, "Check file only, do not update objects: " & Not bolDoUpdate)
-                    WriteLogDebug(1, "Appending LOV Values: " & bolAppendoVerMultiVars)
+                    WriteLogDebug(1, "Appending LOV Values: " & bolAppendMultiSelectVars)
 
                     If Not Exists(strCSVFilePath) Then
                         WriteLogDebug(1, "ERROR: CSV file does not exist: " & strCSVFilePath)
@@ -474,11 +474,11 @@ Public Class aitextrap_variables
                             ' TextFieldParser treats quoted fields as one field by default, so a
                             ' quoted "a, b" in the value column stays whole and can carry several
                             ' LOV values.
-                            Using strCSVFileReader As New TextFieldParser(strCSVFilePath)
+                            Using objCSVFileReader As New TextFieldParser(strCSVFilePath)
 
-                                strCSVFileReader.TextFieldType = FieldType.Delimited
+                                objCSVFileReader.TextFieldType = FieldType.Delimited
 
-                                strCSVFileReader.Delimiters = New String() {","}
+                                objCSVFileReader.Delimiters = New String() {","}
 
                                 Dim currentCSVLine As String()
 
@@ -486,7 +486,7 @@ Public Class aitextrap_variables
                                 ' logs, and record 1 is treated as the header.
                                 Dim intCount As Integer = 1
 
-                                While Not strCSVFileReader.EndOfData
+                                While Not objCSVFileReader.EndOfData
                                     Try
                                         'If we are trial version, then check the number of topics that have been processed
                                         If (intProcessedTopics >= TRIAL_LIMIT And ApplicationLicence.IsTrial) Then
@@ -496,7 +496,7 @@ Public Class aitextrap_variables
 
                                         ' A MalformedLineException from here is logged below, and
                                         ' intCount still advances so later line numbers stay in step.
-                                        currentCSVLine = strCSVFileReader.ReadFields()
+                                        currentCSVLine = objCSVFileReader.ReadFields()
 
                                         'Do not try to update the first line
                                         If intCount > 1 Then
@@ -530,7 +530,7 @@ Public Class aitextrap_variables
                                                         'for permission to updated it
                                                         If securityService.CheckPermissionsForObject(intObjectID, Permission.CheckOutCheckIn) Then
 
-                                                            If UpdateObjectVariable(objectService, variableService, intCount, bolDoUpdate, LibraryVariables, LibraryVariablesListByName, intObjectID, strVariableName, strVariableValue, bolAppendoVerMultiVars) Then
+                                                            If UpdateObjectVariable(objectService, variableService, intCount, bolDoUpdate, LibraryVariables, LibraryVariablesListByName, intObjectID, strVariableName, strVariableValue, bolAppendMultiSelectVars) Then
                                                                 WriteLogDebug(1, "Variable Assigned: Object ID: " & currentCSVLine(0) & "; Variable Name: <" & currentCSVLine(1) & ">; Variable Value: '" & currentCSVLine(2) & "'")
                                                             End If
 
@@ -625,10 +625,10 @@ Public Class aitextrap_variables
                 ' Splits on commas and trims each part, so "a, b" checks "a" and "b". The first
                 ' value not in ListOfValues leaves the function returning False, and nothing is
                 ' assigned or written for that object.
-                Dim lisLVOValues As List(Of String) = VariableValue.Split(","c).ToList
+                Dim lisLOVValues As List(Of String) = VariableValue.Split(","c).ToList
                 Dim AppendList As New List(Of String)
 
-                For Each strValue As String In lisLVOValues
+                For Each strValue As String In lisLOVValues
                     strValue = strValue.Trim
                     If Not objVariable.ListOfValues.Contains(strValue) Then
                         WriteLogDebug(1, "WARNING: Line " & RowCount & ": Invalid value ('" & strValue & "') for variable <" & VariableName & ">")

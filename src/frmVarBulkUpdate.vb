@@ -95,7 +95,7 @@ Public Class frmVarBulkUpdate
         Return True
     End Function
 
-    Private Sub frmStylesReplace_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmVarBulkUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Checking Remove first makes sure a CheckedChanged event runs SetFormElements. If the
         ' saved action is also REMOVE, the later assignment changes nothing and would not hide
         ' either group.
