@@ -152,7 +152,6 @@ Public Class aitextrap_variables
 
                 WriteLogDebug(1, "Starting Bulk Variable Assignment...")
 
-                Dim intCurrentCount As Integer
                 ' The four maps are id to variable, id to name, lower-case name to id, and id to
                 ' name without File variables.
                 Dim LibraryVariables As New Dictionary(Of Integer, AuthorIT.API.Dto.Variable)
@@ -168,7 +167,7 @@ Public Class aitextrap_variables
                 frmMain.LibraryVariablesList = LibraryVariablesList
                 frmMain.LibraryVariablesListByName = LibraryVariablesListByName
                 frmMain.LibraryVariablesExlFileObjectsList = LibraryVariablesExlFileObjectsList
-                frmMain.ListOfValues = (New List(Of String))
+                frmMain.ListOfValues = New List(Of String)
 
                 ' Maps each variable id chosen for removal to its name.
                 Dim objVariablesToRemove As New Dictionary(Of Integer, String)
@@ -213,9 +212,8 @@ Public Class aitextrap_variables
 
                                 objThisVarAssignment.ObjectId = objBrief.ObjectId
 
-                                For Each key As Integer In objVariablesToRemove.Keys
-                                    intCurrentCount = key
-                                    objThisVarAssignment.VariableId = intCurrentCount
+                                For Each intVariableID As Integer In objVariablesToRemove.Keys
+                                    objThisVarAssignment.VariableId = intVariableID
 
                                     WriteLogDebug(2, "Variable ID: " & objThisVarAssignment.VariableId)
                                     WriteLogDebug(2, "Object ID: " & objThisVarAssignment.ObjectId)
@@ -223,11 +221,11 @@ Public Class aitextrap_variables
                                     ' Only assignments that exist are removed. A missing one is
                                     ' logged at level 2 and is not an error.
                                     If variableService.CheckAssignmentExists(objThisVarAssignment) Then
-                                        WriteLogDebug(1, "        Removing Variable Assignment for Variable ID: " & intCurrentCount)
+                                        WriteLogDebug(1, "        Removing Variable Assignment for Variable ID: " & intVariableID)
                                         ' A failed removal is logged and the loop carries on with
                                         ' the next variable and object.
-                                        If Not GoRemoveVariable(variableService, intCurrentCount, objBrief.ObjectId) Then
-                                            WriteLogDebug(1, "ERROR: Could not remove Variable ID: " & intCurrentCount & " from Object ID: " & objBrief.ObjectId)
+                                        If Not GoRemoveVariable(variableService, intVariableID, objBrief.ObjectId) Then
+                                            WriteLogDebug(1, "ERROR: Could not remove Variable ID: " & intVariableID & " from Object ID: " & objBrief.ObjectId)
                                         End If
                                     Else
                                         WriteLogDebug(2, "        Variable not assigned.")
@@ -288,10 +286,7 @@ Public Class aitextrap_variables
 
                         WriteLogDebug(1, "Adding variable: <" & strVarToAddName & "> (" & intVarToAddID & ")")
                         WriteLogDebug(1, "Adding value: " & strVarToAddValue)
-                        bolAppendMultiSelectVars = frmMain.chkAppendMultiSelectVars.Checked
                         WriteLogDebug(1, "Appending LOV Values: " & bolAppendMultiSelectVars)
-
-                        Dim objThisVarAssignment As New VariableAssignment()
 
                         WriteLogDebug(1, "Assigning to object:")
 
@@ -660,7 +655,6 @@ Public Class aitextrap_variables
             End If
 
             Dim thisVarAssignment As New VariableAssignment
-            thisVarAssignment = New VariableAssignment()
             With thisVarAssignment
                 .ObjectId = ObjectID
                 .VariableId = intVariableID

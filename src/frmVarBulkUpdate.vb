@@ -165,8 +165,8 @@ Public Class frmVarBulkUpdate
         Dim AITVariableId As Integer = cmbVariableToAdd.SelectedItem.key
         If LibraryVariables.ContainsKey(AITVariableId) Then
             SelectedVariableToAdd = LibraryVariables(AITVariableId)
-            ' Type 0 is handled as free text, entered in the text box.
-            If LibraryVariables(AITVariableId).VariableType = 0 Then
+            ' A text variable's value is entered in the text box.
+            If LibraryVariables(AITVariableId).VariableType = VariableType.Text Then
                 txtVariableValueToAdd.Show()
                 chkListSelectToAdd.Hide()
                 chkAppendMultiSelectVars.Hide()
